@@ -5,7 +5,9 @@ Option Explicit On
 Namespace My
 
     Partial Friend Class MyApplication
-
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = My.Forms.Form1
+        End Sub
     End Class
 End Namespace
 
