@@ -520,7 +520,7 @@ Public Class myTextboxControl
     End Sub
 
     Private Sub ToolTip1_Draw(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawToolTipEventArgs) Handles toolTip1.Draw
-        Dim tip As String = "Now this is a TOOLTIP!"
+        Dim tip As String = ToolTipTitle
         Using background As New LinearGradientBrush(e.Bounds, Color.AntiqueWhite, Color.CornflowerBlue, LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(background, e.Bounds)
         End Using
@@ -528,12 +528,14 @@ Public Class myTextboxControl
         Dim textY As Integer = 40
         e.Graphics.DrawLine(Pens.Black, 0, textY, e.Bounds.Width, textY)
         Using tipFont As Font = New Font(e.Font, FontStyle.Bold)
-            ' The caption is centred in the band above the divider at y = 40. For example, a width
-            ' of 200 with a text width of 120 gives textX = 40.
+            ' ToolTipTitle is centred in the band above the divider at y = 40, and the tooltip's own
+            ' text is drawn below it. For example, a width of 200 with a title width of 120 gives
+            ' textX = 40.
             Dim textX As Integer = CInt((e.Bounds.Width - e.Graphics.MeasureString(tip, tipFont).Width) \ 2)
             Dim y As Integer = CInt((textY - e.Graphics.MeasureString(tip, tipFont).Height) \ 2)
             e.Graphics.DrawString(tip, tipFont, Brushes.Black, textX, y)
         End Using
+        e.Graphics.DrawString(e.ToolTipText, e.Font, Brushes.Black, 0, textY)
     End Sub
 
     Public Function mySplitMessage(ByVal paramMsgLength As Int16) As String
