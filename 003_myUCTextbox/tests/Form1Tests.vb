@@ -38,6 +38,13 @@ Public Class Form1Tests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types the keys into the box, moves focus on and returns what the box then shows.</summary>
+    Private Function TypeAndLeave(ByVal name As String, ByVal keys As String) As String
+        Type(Box(name), keys)
+        Leave()
+        Return Inner(Box(name)).Text
+    End Function
+
     <Fact>
     Public Sub NumericBoxTakesDigitsAndFormatsOnLeaving()
         Type(Box("one"), "3a.4b56")
@@ -46,31 +53,23 @@ Public Class Form1Tests
         Assert.Equal("3.46", Inner(Box("one")).Text)
 
         Box("one").textbox_Format = myTextboxControl.enumTextboxFormat.Normal
-        Type(Box("one"), "007.50")
-        Leave()
-        Assert.Equal("7.5", Inner(Box("one")).Text)
+        Assert.Equal("7.5", TypeAndLeave("one", "007.50"))
     End Sub
 
     <Fact>
     Public Sub CurrencyBoxShowsDollarsAndReadsWithout()
-        Type(Box("two"), "1234.5")
-        Leave()
-        Assert.Equal("$1,234.50", Inner(Box("two")).Text)
+        Assert.Equal("$1,234.50", TypeAndLeave("two", "1234.5"))
         Assert.Equal("1234.50", Box("two").myText)
     End Sub
 
     <Fact>
     Public Sub TrimZeroAndPercentSignFinishTheNumber()
         Box("one").TrimZero = True
-        Type(Box("one"), "12.5")
-        Leave()
-        Assert.Equal("12.5", Inner(Box("one")).Text)
+        Assert.Equal("12.5", TypeAndLeave("one", "12.5"))
 
         Box("one").TrimZero = False
         Box("one").PercentSign = True
-        Type(Box("one"), "12.5")
-        Leave()
-        Assert.Equal("12.50%", Inner(Box("one")).Text)
+        Assert.Equal("12.50%", TypeAndLeave("one", "12.5"))
         Box("one").mySelect()
         Leave()
         Assert.Equal("12.50%", Inner(Box("one")).Text)
@@ -83,14 +82,10 @@ Public Class Form1Tests
         Leave()
         Assert.Equal("New York-City", Inner(Box("three")).Text)
 
-        Type(Box("three"), "USA")
-        Leave()
-        Assert.Equal("USA", Inner(Box("three")).Text)
+        Assert.Equal("USA", TypeAndLeave("three", "USA"))
 
         Box("three").textbox_Type = myTextboxControl.enumTextBoxType.AlphaNumberc
-        Type(Box("three"), "route 66b")
-        Leave()
-        Assert.Equal("Route 66b", Inner(Box("three")).Text)
+        Assert.Equal("Route 66b", TypeAndLeave("three", "route 66b"))
     End Sub
 
     <Fact>
@@ -140,8 +135,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ValueLeftIsOfferedAgain()
-        Type(Box("three"), "new york")
-        Leave()
+        TypeAndLeave("three", "new york")
         Assert.Contains("New York", Inner(Box("three")).AutoCompleteCustomSource.Cast(Of String))
     End Sub
 
