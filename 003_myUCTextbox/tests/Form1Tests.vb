@@ -47,7 +47,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub NumericBoxTakesDigitsAndFormatsOnLeaving()
-        Type(Box("one"), "3a.4b56")
+        Type(Box("one"), "3a.4b567{BACKSPACE}")
         Assert.Equal("3.456", Inner(Box("one")).Text)
         Leave()
         Assert.Equal("3.46", Inner(Box("one")).Text)
