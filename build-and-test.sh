@@ -1,9 +1,10 @@
 #!/bin/bash
-# Builds the three parts, their examples and their tests, then runs every test on a virtual
-# display with a window manager (Windows Forms needs one to activate a form and route keys).
+# Builds the three parts (through the examples and tests that reference them), then runs every
+# test on a virtual display with a window manager (Windows Forms needs one to activate a form and
+# route keys).
 set -eo pipefail
 cd "$(dirname "$0")"
-for project in */src/*.vbproj */example/*.vbproj */tests/*.vbproj; do
+for project in */example/*.vbproj */tests/*.vbproj; do
     dotnet build "$project" -nologo -v q "-clp:ErrorsOnly;NoSummary"
 done
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"

@@ -95,11 +95,10 @@ Public Class NorraNorTests
             Assert.NotEqual(Rectangle.Empty, Find(picture, Color.Blue, 60))
         Next
 
-        Dim krypton As New NorraNor.NorraNor With {.Size = New Size(100, 40), .BackColor1 = Color.Red, .BackColor2 = Color.Blue}
-        Dim kryptonPicture As New Bitmap(100, 40)
-        krypton.DrawToBitmap(kryptonPicture, New Rectangle(0, 0, 100, 40))
-        Assert.Equal(NorraNor.NorraNor.ColorEffect.KryptonLook, krypton.BackColorFillingStyle)
-        Assert.True(Near(kryptonPicture.GetPixel(50, 36), Color.Blue, 60), kryptonPicture.GetPixel(50, 36).ToString)
+        Assert.Equal(NorraNor.NorraNor.ColorEffect.KryptonLook, New NorraNor.NorraNor().BackColorFillingStyle)
+        button.BackColorFillingStyle = NorraNor.NorraNor.ColorEffect.KryptonLook
+        picture = button.Paint()
+        Assert.True(Near(picture.GetPixel(50, 36), Color.Blue, 60), picture.GetPixel(50, 36).ToString)
 
         button.BackColorFillingStyle = NorraNor.NorraNor.ColorEffect.NormalVertical
         button.Enabled = False
