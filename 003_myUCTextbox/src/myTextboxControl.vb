@@ -322,7 +322,7 @@ Public Class myTextboxControl
                 If _trimZero Then
                     ' Only one trailing "0" character is removed, so "12.50" becomes "12.5" and
                     ' "10.00" becomes "10.0".
-                    If myTextBox.Text.Substring(myTextBox.Text.Trim.Length() - 1, 1) = "0" Then
+                    If myTextBox.Text.Trim.EndsWith("0") Then
                         myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
                     End If
                 End If
@@ -403,8 +403,10 @@ Public Class myTextboxControl
                     myTextBox.Text = FormatCurrency(Val(myText))
                 End If
                 If myLen Then
-                    If _trimZero Then
-                        If myTextBox.Text.Substring(myTextBox.Text.Trim.Length() - 1, 1) = "0" Then
+                    ' The myText setter has already trimmed one zero. Only a currency text formatted
+                    ' again above still needs its zero trimmed.
+                    If _trimZero And _Currency Then
+                        If myTextBox.Text.Trim.EndsWith("0") Then
                             myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
                         End If
                     End If

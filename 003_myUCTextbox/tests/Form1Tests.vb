@@ -66,6 +66,9 @@ Public Class Form1Tests
     Public Sub TrimZeroAndPercentSignFinishTheNumber()
         Box("one").TrimZero = True
         Assert.Equal("12.5", TypeAndLeave("one", "12.5"))
+        Assert.Equal("10.0", TypeAndLeave("one", "10"))
+        Box("one").myText = ""
+        Assert.Equal("", Inner(Box("one")).Text)
 
         Box("one").TrimZero = False
         Box("one").PercentSign = True
