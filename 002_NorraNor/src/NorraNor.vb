@@ -638,6 +638,7 @@ Public Class NorraNor
         End If
         If ImageStyle = ImageStyleOptions.ImageWithoutBorderAndBackground And Image IsNot Nothing Then
           MyMouseClick = False
+          myPath.Dispose()
           Return
         End If
 
@@ -846,8 +847,8 @@ Public Class NorraNor
     If MouseOver = True Then
       If MyMouseOverImage IsNot Nothing Then MyImage = MyMouseOverImage
     End If
-    ' Builds a new greyed bitmap on every paint while disabled. A set MouseOverImage is greyed
-    ' the same way.
+    ' Builds a new greyed bitmap on every paint while disabled, disposed at the end of this sub.
+    ' A set MouseOverImage is greyed the same way.
     If Enabled = False Then MyImage = GetDisabledImage(MyImage)
     ' This writes the field, so once a borderless image has been painted, ImageLayout stays
     ' AutoFit even after ImageStyle is changed back.
@@ -948,6 +949,7 @@ Public Class NorraNor
       If newImagePosition_y <= 1 Then newImagePosition_y = 1
       e.Graphics.DrawImage(MyImage, New Point(CInt(newImagePosition_x), CInt(newImagePosition_y)))
     End If
+    If Enabled = False Then MyImage.Dispose()
   End Sub
 
   ''' <summary>
@@ -1064,19 +1066,21 @@ Public Class NorraNor
       End If
     End If
     ' Disabled text is always silver, whatever TextColor is set to.
+    Dim textBrush As New SolidBrush(MyTextColor)
     If Enabled = False Then
       If UseMnemonic Then
-        e.Graphics.DrawString(textToDraw, Font, New SolidBrush(Color.Silver), New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
+        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
       Else
-        e.Graphics.DrawString(textToDraw, Font, New SolidBrush(Color.Silver), New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
+        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
       End If
     Else
       If UseMnemonic Then
-        e.Graphics.DrawString(textToDraw, Font, New SolidBrush(MyTextColor), New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
+        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
       Else
-        e.Graphics.DrawString(textToDraw, Font, New SolidBrush(MyTextColor), New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
+        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
       End If
     End If
+    textBrush.Dispose()
     mySTRG.Dispose()
   End Sub
 

@@ -126,9 +126,9 @@ Public Class myTextboxControl
         Set(ByVal Value As String)
             _toolTipMessage = Value
             _toolTipTmpMsg = mySplitMessage(_toolTipMsgLenghtOfALine)
-            ' The raw message goes on the inner box here. myToolOn later replaces it with the
-            ' wrapped copy.
-            toolTip1.SetToolTip(myTextBox, _toolTipMessage)
+            ' With the tooltip on, the raw message goes on the inner box here. myToolOn later
+            ' replaces it with the wrapped copy.
+            If _toolTipOnOff = enumToolTipOnOff.On Then toolTip1.SetToolTip(myTextBox, _toolTipMessage)
         End Set
     End Property
     <System.ComponentModel.Description("Enter ToolTip delay time in milisecond.")> _
@@ -320,9 +320,9 @@ Public Class myTextboxControl
                     myTextBox.Text = FormatCurrency(Val(_Text))
                 End If
                 If _trimZero Then
-                    ' Only one trailing "0" character is removed, so "12.50" becomes "12.5" and
-                    ' "10.00" becomes "10.0".
-                    If myTextBox.Text.Trim.EndsWith("0") Then
+                    ' Only one trailing "0" character of a decimal part is removed, so "12.50"
+                    ' becomes "12.5" and "10.00" becomes "10.0", while "10" stays "10".
+                    If myTextBox.Text.Trim.EndsWith("0") And myTextBox.Text.Contains(".") Then
                         myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
                     End If
                 End If
@@ -351,7 +351,7 @@ Public Class myTextboxControl
         toolTip1.ToolTipIcon = _toolTipIcon
         toolTip1.ToolTipTitle = _toolTipTitle
         toolTip1.AutomaticDelay = _toolTipAutoDelayTime
-        toolTip1.SetToolTip(Me, _toolTipMessage)
+        If _toolTipOnOff = enumToolTipOnOff.On Then toolTip1.SetToolTip(Me, _toolTipMessage)
         myTextBox.AutoCompleteCustomSource = _autoCompleteStringCollection
         If _toolTipOnOff = enumToolTipOnOff.On Then
             If _toolTipEvent = enumToolTipEvent.onMouseHover Or _toolTipEvent = enumToolTipEvent.onBoth Then
@@ -406,7 +406,7 @@ Public Class myTextboxControl
                     ' The myText setter has already trimmed one zero. Only a currency text formatted
                     ' again above still needs its zero trimmed.
                     If _trimZero And _Currency Then
-                        If myTextBox.Text.Trim.EndsWith("0") Then
+                        If myTextBox.Text.Trim.EndsWith("0") And myTextBox.Text.Contains(".") Then
                             myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
                         End If
                     End If
@@ -548,7 +548,7 @@ Public Class myTextboxControl
         len1 = paramMsgLength
         tmpLen = paramMsgLength
         Dim myExtraLen As Int16 = 0
-        _toolTipMessage.Replace(Chr(13), "")
+        _toolTipMessage = _toolTipMessage.Replace(Chr(13), "")
         ' The message is cut into chunks of about paramMsgLength characters joined by CR. Each
         ' chunk is stretched to the next space or '.', and the character at the break is not
         ' copied because Next adds one more to pos. With length 10, "Enter the customer name."

@@ -69,6 +69,9 @@ Public Class Form1Tests
         Assert.Equal("10.0", TypeAndLeave("one", "10"))
         Box("one").myText = ""
         Assert.Equal("", Inner(Box("one")).Text)
+        Box("one").textbox_Format = myTextboxControl.enumTextboxFormat.Normal
+        Assert.Equal("100", TypeAndLeave("one", "100"))
+        Box("one").textbox_Format = myTextboxControl.enumTextboxFormat.Formated
 
         Box("one").TrimZero = False
         Box("one").PercentSign = True
