@@ -351,9 +351,9 @@ Public Class myTextboxControl
         toolTip1.ToolTipIcon = _toolTipIcon
         toolTip1.ToolTipTitle = _toolTipTitle
         toolTip1.AutomaticDelay = _toolTipAutoDelayTime
-        If _toolTipOnOff = enumToolTipOnOff.On Then toolTip1.SetToolTip(Me, _toolTipMessage)
         myTextBox.AutoCompleteCustomSource = _autoCompleteStringCollection
         If _toolTipOnOff = enumToolTipOnOff.On Then
+            toolTip1.SetToolTip(Me, _toolTipMessage)
             If _toolTipEvent = enumToolTipEvent.onMouseHover Or _toolTipEvent = enumToolTipEvent.onBoth Then
                 myToolOn()
             End If
