@@ -542,7 +542,7 @@ Public Class NorraNor
   Private Sub DrawNorraNor(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyRoundVariable As Integer)
     e.Graphics.SmoothingMode = SmoothingMode.HighQuality
     ' Half the corner size, rounded down. For example, Rounded 7 gives 3.
-    Dim MyRoundVariable2 As Integer = CInt(Int(MyRoundVariable / 2))
+    Dim MyRoundVariable2 As Integer = MyRoundVariable \ 2
 
     Dim myPath As New GraphicsPath() 'Creating Graphics Path the main path of Drawing
 
@@ -565,7 +565,7 @@ Public Class NorraNor
       ' each arc to the previous one with a straight line, which forms the edges.
       myPath.AddArc(1, 1, 3, 3, 180, 90)
     Else
-      myPath.AddArc(1, 1, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 180, 90)
+      myPath.AddArc(1, 1, MyRoundVariable, MyRoundVariable, 180, 90)
     End If
 
     'UpperRightCorner
@@ -575,21 +575,21 @@ Public Class NorraNor
     Else
       ' The arc box ends at Width - 1, matching the 1 px inset on the left. For example, Width
       ' 100 and Rounded 20 give x = 79, so the box covers 79..99.
-      myPath.AddArc(CInt(Me.Width - (1 + MyRoundVariable)), 1, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 270, 90)
+      myPath.AddArc(Me.Width - (1 + MyRoundVariable), 1, MyRoundVariable, MyRoundVariable, 270, 90)
     End If
 
     'BottomRightCorner
     If MyDrawBottomRightCorner = False Then
       myPath.AddArc(Me.Width - 4, Me.Height - 4, 3, 3, 0, 90)
     Else
-      myPath.AddArc(CInt(Me.Width - (1 + MyRoundVariable)), CInt(Me.Height - (1 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 0, 90)
+      myPath.AddArc(Me.Width - (1 + MyRoundVariable), Me.Height - (1 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
     End If
 
     'BottomLeftCorner
     If MyDrawBottomLeftCorner = False Then
       myPath.AddArc(1, Me.Height - 4, 3, 3, 90, 90)
     Else
-      myPath.AddArc(1, CInt(Me.Height - (1 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 90, 90)
+      myPath.AddArc(1, Me.Height - (1 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
     End If
 
     ' Closing joins the bottom-left arc back to the upper-left one, which forms the left edge.
@@ -648,25 +648,25 @@ Public Class NorraNor
           ' use a 3 px arc ending at Width - 2.
           e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, 3, 3, 180, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 180, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, MyRoundVariable, MyRoundVariable, 180, 90)
         End If
 
         If MyDrawUpperRightCorner = False Then
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 5), 2, 3, 3, 270, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - 5, 2, 3, 3, 270, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + MyRoundVariable)), 2, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 270, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable), 2, MyRoundVariable, MyRoundVariable, 270, 90)
         End If
 
         If MyDrawBottomRightCorner = False Then
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 5), CInt(Me.Height - 5), 3, 3, 0, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - 5, Me.Height - 5, 3, 3, 0, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + MyRoundVariable)), CInt(Me.Height - (2 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 0, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable), Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
         End If
 
         If MyDrawBottomLeftCorner = False Then
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, CInt(Me.Height - 5), 3, 3, 90, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, Me.Height - 5, 3, 3, 90, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, CInt(Me.Height - (2 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 90, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
         End If
 
         '*********************************************************************************************************************************************
@@ -676,43 +676,43 @@ Public Class NorraNor
           ' The straight edges start and end where the arcs leave off: 3 px in from a square
           ' corner, or half the corner size in from a rounded one. For example, Width 100 and
           ' Rounded 20 make the top edge run from 90 to 12.
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + Int(1))), 2, 2 + Int(1), 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + 1), 2, 2 + 1, 2)
         ElseIf MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + MyRoundVariable2)), 2, 2 + Int(1), 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + 1, 2)
         ElseIf MyDrawUpperLeftCorner = True And MyDrawUpperRightCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + Int(1))), 2, 2 + MyRoundVariable2, 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + 1), 2, 2 + MyRoundVariable2, 2)
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (2 + MyRoundVariable2)), 2, 2 + MyRoundVariable2, 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + MyRoundVariable2, 2)
         End If
 
         If MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 2), (2 + Int(1)), CInt(Me.Width - 2), CInt(Me.Height - (1 + Int(1))))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + 1))
         ElseIf MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 2), (2 + Int(1)), CInt(Me.Width - 2), CInt(Me.Height - (1 + MyRoundVariable2)))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
         ElseIf MyDrawUpperRightCorner = True And MyDrawBottomRightCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 2), (2 + MyRoundVariable2), CInt(Me.Width - 2), CInt(Me.Height - (1 + Int(1))))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + 1))
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - 2), (2 + MyRoundVariable2), CInt(Me.Width - 2), CInt(Me.Height - (1 + MyRoundVariable2)))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
         End If
 
         If MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (1 + Int(1))), CInt(Me.Height - 2), 2 + Int(1), CInt(Me.Height - 2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + 1, Me.Height - 2)
         ElseIf MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (1 + Int(1))), CInt(Me.Height - 2), 2 + MyRoundVariable2, CInt(Me.Height - 2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
         ElseIf MyDrawBottomRightCorner = True And MyDrawBottomLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (1 + MyRoundVariable2)), CInt(Me.Height - 2), 2 + Int(1), CInt(Me.Height - 2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + 1, Me.Height - 2)
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), CInt(Me.Width - (1 + MyRoundVariable2)), CInt(Me.Height - 2), 2 + MyRoundVariable2, CInt(Me.Height - 2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
         End If
 
         If MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + Int(1)), 2, CInt(Me.Height - (2 + Int(1))))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + 1))
         ElseIf MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, CInt(Me.Height - (2 + Int(1))))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + 1))
         ElseIf MyDrawBottomLeftCorner = True And MyDrawUpperLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + Int(1)), 2, CInt(Me.Height - (2 + MyRoundVariable2)))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyRoundVariable2))
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, CInt(Me.Height - (2 + MyRoundVariable2)))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + MyRoundVariable2))
         End If
         '----------------------------------------------------------------------------------------------------------------------
 
@@ -739,25 +739,25 @@ Public Class NorraNor
       If MyDrawUpperLeftCorner = False Then
         e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, 3, 3, 180, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 180, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, MyRoundVariable, MyRoundVariable, 180, 90)
       End If
 
       If MyDrawUpperRightCorner = False Then
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), CInt(Me.Width - 5), 2, 3, 3, 270, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - 5, 2, 3, 3, 270, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), CInt(Me.Width - (2 + MyRoundVariable)), 2, CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 270, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyRoundVariable), 2, MyRoundVariable, MyRoundVariable, 270, 90)
       End If
 
       If MyDrawBottomRightCorner = False Then
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), CInt(Me.Width - 5), CInt(Me.Height - 5), 3, 3, 0, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - 5, Me.Height - 5, 3, 3, 0, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), CInt(Me.Width - (2 + MyRoundVariable)), CInt(Me.Height - (2 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 0, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyRoundVariable), Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
       End If
 
       If MyDrawBottomLeftCorner = False Then
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, CInt(Me.Height - 5), 3, 3, 90, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, Me.Height - 5, 3, 3, 90, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, CInt(Me.Height - (2 + MyRoundVariable)), CInt(0 + MyRoundVariable), CInt(0 + MyRoundVariable), 90, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
       End If
 
 
@@ -765,43 +765,43 @@ Public Class NorraNor
       'CHECKING ANY COMBINATION OF ROUND CORNER CURVES AND STRAIGHT LINES AND APPLY SILVER LIGHT ALONG THE LINES
 
       If MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (2 + Int(1))), 2, 2 + Int(1), 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + 1), 2, 2 + 1, 2)
       ElseIf MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (2 + MyRoundVariable2)), 2, 2 + Int(1), 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + 1, 2)
       ElseIf MyDrawUpperLeftCorner = True And MyDrawUpperRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (2 + Int(1))), 2, 2 + MyRoundVariable2, 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + 1), 2, 2 + MyRoundVariable2, 2)
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (2 + MyRoundVariable2)), 2, 2 + MyRoundVariable2, 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + MyRoundVariable2, 2)
       End If
 
       If MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - 2), (2 + Int(1)), CInt(Me.Width - 2), CInt(Me.Height - (1 + Int(1))))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + 1))
       ElseIf MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - 2), (2 + Int(1)), CInt(Me.Width - 2), CInt(Me.Height - (1 + MyRoundVariable2)))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
       ElseIf MyDrawUpperRightCorner = True And MyDrawBottomRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - 2), (2 + MyRoundVariable2), CInt(Me.Width - 2), CInt(Me.Height - (1 + Int(1))))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + 1))
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - 2), (2 + MyRoundVariable2), CInt(Me.Width - 2), CInt(Me.Height - (1 + MyRoundVariable2)))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
       End If
 
       If MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (1 + Int(1))), CInt(Me.Height - 2), 2 + Int(1), CInt(Me.Height - 2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + 1, Me.Height - 2)
       ElseIf MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (1 + Int(1))), CInt(Me.Height - 2), 2 + MyRoundVariable2, CInt(Me.Height - 2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
       ElseIf MyDrawBottomRightCorner = True And MyDrawBottomLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (1 + MyRoundVariable2)), CInt(Me.Height - 2), 2 + Int(1), CInt(Me.Height - 2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + 1, Me.Height - 2)
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), CInt(Me.Width - (1 + MyRoundVariable2)), CInt(Me.Height - 2), 2 + MyRoundVariable2, CInt(Me.Height - 2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
       End If
 
       If MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + Int(1)), 2, CInt(Me.Height - (2 + Int(1))))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + 1))
       ElseIf MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, CInt(Me.Height - (2 + Int(1))))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + 1))
       ElseIf MyDrawBottomLeftCorner = True And MyDrawUpperLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + Int(1)), 2, CInt(Me.Height - (2 + MyRoundVariable2)))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyRoundVariable2))
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, CInt(Me.Height - (2 + MyRoundVariable2)))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + MyRoundVariable2))
       End If
     End If
     '----------------------------------------------------------------------------------------------------------------------
@@ -818,7 +818,7 @@ Public Class NorraNor
           focusPen.DashStyle = DashStyle.Dot
           ' The focus rectangle sits 7 px inside each edge, plus an eighth of the corner size.
           ' For example, Rounded 20 gives 7 + 10 \ 4 = 9 px, so the width is Width - 18.
-          Dim Variable As Integer = CInt(Int(MyRoundVariable2 / 4))
+          Dim Variable As Integer = MyRoundVariable2 \ 4
           e.Graphics.DrawRectangle(focusPen, 7 + Variable, 7 + Variable, Width - (7 + Variable + (7 + Variable)), Height - (7 + Variable + (7 + Variable)))
           focusPen.Dispose()
         End If
@@ -915,7 +915,7 @@ Public Class NorraNor
       If MyImagePosition = ImagePositionOptions.TopLeft Then
         ' Left-aligned images start half the corner size plus 3 px in, to clear a rounded
         ' corner.
-        newImagePosition_x = CInt(MyRoundVariable2 + 3)
+        newImagePosition_x = MyRoundVariable2 + 3
         newImagePosition_y = 3
       ElseIf MyImagePosition = ImagePositionOptions.TopCenter Then
         newImagePosition_x = (Width - myBmpSize.Width) / 2
@@ -924,7 +924,7 @@ Public Class NorraNor
         newImagePosition_x = (Width - MyRoundVariable2) - myBmpSize.Width - 2
         newImagePosition_y = 3
       ElseIf MyImagePosition = ImagePositionOptions.MiddleLeft Then
-        newImagePosition_x = CInt(MyRoundVariable2 + 3)
+        newImagePosition_x = MyRoundVariable2 + 3
         ' MiddleLeft and MiddleCenter are placed 4 px below the true vertical centre.
         newImagePosition_y = (Height - myBmpSize.Height) / 2 + 4
       ElseIf MyImagePosition = ImagePositionOptions.MiddleCenter Then
@@ -934,7 +934,7 @@ Public Class NorraNor
         newImagePosition_x = (Width - MyRoundVariable2) - myBmpSize.Width - 2
         newImagePosition_y = (Height - myBmpSize.Height) / 2
       ElseIf MyImagePosition = ImagePositionOptions.BottomLeft Then
-        newImagePosition_x = CInt(MyRoundVariable2 + 3)
+        newImagePosition_x = MyRoundVariable2 + 3
         newImagePosition_y = Height - myBmpSize.Height - 2
       ElseIf MyImagePosition = ImagePositionOptions.BottomCenter Then
         newImagePosition_x = (Width - myBmpSize.Width) / 2
@@ -963,7 +963,7 @@ Public Class NorraNor
 
     ' Right-aligned text moves right by a fifth of the corner size. For example, Rounded 20
     ' gives 4 px.
-    Dim MyVariable As Integer = CInt(Int(MyRoundVariable / 5))
+    Dim MyVariable As Integer = MyRoundVariable \ 5
 
     ' With UseMnemonic, the "&" is measured but not drawn. Centred and right-aligned text is
     ' shifted right to make up for it. For example, an "&" 10 px wide gives MoveText 8, and
@@ -990,50 +990,50 @@ Public Class NorraNor
 
     'TopCenter
     If MyTextPosition = TextPositionOptions.TopCenter Then
-      textposition_x_MyVariable = CSng((Width - textBounds.Width) / 2) + MoveText \ 2
+      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
       textposition_y_MyVariable = 1
     End If
 
     'TopRight
     If MyTextPosition = TextPositionOptions.TopRight Then
-      textposition_x_MyVariable = (CInt(Me.Width - MyRoundVariable2) - textBounds.Width + MyVariable) + MoveText - 0
+      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
       textposition_y_MyVariable = 1
     End If
 
     'MiddleLeft
     If MyTextPosition = TextPositionOptions.MiddleLeft Then
       textposition_x_MyVariable = MyRoundVariable2
-      textposition_y_MyVariable = CSng((Height - textBounds.Height) / 2)
+      textposition_y_MyVariable = (Height - textBounds.Height) / 2
     End If
 
     'MiddleCenter
     If MyTextPosition = TextPositionOptions.MiddleCenter Then
-      textposition_x_MyVariable = CSng((Width - textBounds.Width) / 2) + MoveText \ 2
-      textposition_y_MyVariable = CSng((Height - textBounds.Height) / 2)
+      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
+      textposition_y_MyVariable = (Height - textBounds.Height) / 2
     End If
 
     'MiddleRight
     If MyTextPosition = TextPositionOptions.MiddleRight Then
-      textposition_x_MyVariable = (CInt(Me.Width - MyRoundVariable2) - textBounds.Width + MyVariable) + MoveText
-      textposition_y_MyVariable = CSng((Height - textBounds.Height) / 2)
+      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
+      textposition_y_MyVariable = (Height - textBounds.Height) / 2
     End If
 
     'BottomLeft
     If MyTextPosition = TextPositionOptions.BottomLeft Then
-      textposition_x_MyVariable = CInt(MyRoundVariable2 + 1)
-      textposition_y_MyVariable = CSng(Height - textBounds.Height - 1)
+      textposition_x_MyVariable = MyRoundVariable2 + 1
+      textposition_y_MyVariable = Height - textBounds.Height - 1
     End If
 
     'BottomCenter
     If MyTextPosition = TextPositionOptions.BottomCenter Then
-      textposition_x_MyVariable = CSng((Width - textBounds.Width) / 2) + MoveText \ 2
-      textposition_y_MyVariable = CSng(Height - textBounds.Height - 1)
+      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
+      textposition_y_MyVariable = Height - textBounds.Height - 1
     End If
 
     'BottomRight
     If MyTextPosition = TextPositionOptions.BottomRight Then
-      textposition_x_MyVariable = (CInt(Me.Width - MyRoundVariable2) - textBounds.Width + MyVariable) + MoveText
-      textposition_y_MyVariable = CSng(Height - textBounds.Height - 1)
+      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
+      textposition_y_MyVariable = Height - textBounds.Height - 1
     End If
 
     ' Text wider or taller than the control would start off-edge; it is pinned to 1.
@@ -1125,7 +1125,7 @@ Public Class NorraNor
         ' Two transparent colours skip the HSL tinting and give a plain vertical gradient.
         myLinColor = New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Vertical)
       Else
-        Dim myKryptonLuminosityValue2 As Object
+        Dim myKryptonLuminosityValue2 As Double
         ' The two halves add up to brightness + 0.9, capped to 0.95 when over 1. Brightness 0.5
         ' gives 1.4, capped to 0.95. Brightness 0.04 gives 0.94.
         myKryptonLuminosityValue2 = (MyBackColor1.GetBrightness + 0.9) / 2 + (MyBackColor1.GetBrightness + 0.9) / 2
@@ -1133,7 +1133,7 @@ Public Class NorraNor
           myKryptonLuminosityValue2 = 0.95
         End If
 
-        Dim myKryptonLuminosityValue As Object
+        Dim myKryptonLuminosityValue As Double
         myKryptonLuminosityValue = (MyBackColor1.GetBrightness + 1) / 2
         ' Pure white would come out the same for both tints, so both are set to full luminosity.
         If MyBackColor1.GetBrightness = 1 Then
@@ -1143,8 +1143,8 @@ Public Class NorraNor
         ' GetHue returns degrees 0..360, while HSL_to_RGB expects hue in 0..1, hence the
         ' division by 360. The lighter tint uses luminosity (brightness + 1) / 2; for example
         ' 0.5 becomes 0.75.
-        Dim myColor234 As Color = HSL_to_RGB(CDbl(MyBackColor1.GetHue / 360), MyBackColor1.GetSaturation, CDbl((myKryptonLuminosityValue)))
-        Dim myColor2 As Color = HSL_to_RGB(CDbl(MyBackColor1.GetHue / 360), MyBackColor1.GetSaturation, CDbl((myKryptonLuminosityValue2)))
+        Dim myColor234 As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myKryptonLuminosityValue)
+        Dim myColor2 As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myKryptonLuminosityValue2)
 
         Dim blend As ColorBlend
         Dim linGrBrush As LinearGradientBrush
@@ -1179,11 +1179,10 @@ Public Class NorraNor
       '************************************************************************************************************************************************
       'this is a bit darker in the center and lighter at the edges
     ElseIf MyColorFillingStyle = ColorEffect.SunShineLook Then
-      Dim Buffa As System.Drawing.Drawing2D.GraphicsPath = MyPath
       ' The path gradient uses the button outline itself. BackColor2 sits at the centre and
       ' BackColor1 at the edges, and it fills directly and returns, so the linear brush below is
       ' not used.
-      Dim path_buffer As PathGradientBrush = New PathGradientBrush(Buffa)
+      Dim path_buffer As PathGradientBrush = New PathGradientBrush(MyPath)
       path_buffer.CenterColor = MyBackColor2
       path_buffer.SurroundColors = New Color() {MyBackColor1}
       ' The centre colour stays solid over the inner 80% of the width and 60% of the height
@@ -1301,9 +1300,9 @@ Public Class NorraNor
                              ByVal Sat As Double,
                              ByVal Lum As Double) As Color
     ' If saturation is 0, the color is a shade of gray
-    Dim RGB_R As Double = CDbl(0)
-    Dim RGB_G As Double = CDbl(0)
-    Dim RGB_B As Double = CDbl(0)
+    Dim RGB_R As Double = 0
+    Dim RGB_G As Double = 0
+    Dim RGB_B As Double = 0
     ' Luminosity 0 is black whatever the hue. Saturation 0 gives grey with all three components
     ' equal to the luminosity.
     If Lum = 0 Then
@@ -1311,13 +1310,13 @@ Public Class NorraNor
     ElseIf Sat = 0 Then
       RGB_R = Lum : RGB_G = Lum : RGB_B = Lum
     Else
-      Dim temp1 As Double = CDbl(0)
-      Dim temp2 As Double = CDbl(0)
+      Dim temp1 As Double = 0
+      Dim temp2 As Double = 0
       ' Calculate temporary variables
       temp2 = CDbl(IIf(Lum <= 0.5, Lum * (1.0 + Sat), Lum + Sat - (Lum * Sat)))
       ' temp2 and temp1 are the upper and lower bounds for each channel. For example, L 0.5 and
       ' S 1 give temp2 = 1 and temp1 = 0.
-      temp1 = CDbl(2.0 * Lum - temp2)
+      temp1 = 2.0 * Lum - temp2
       ' Set each of the three components, red, green, and
       ' blue. Then expand each to the next threshold.
       Dim TempRGB(2) As Double
@@ -1325,9 +1324,9 @@ Public Class NorraNor
       Dim i As Integer
       ' Red is sampled a third of the hue circle ahead of green and blue a third behind; the
       ' values are wrapped into 0..1 below.
-      TempRGB(0) = CDbl(Hue + 1.0 / 3.0)
+      TempRGB(0) = Hue + 1.0 / 3.0
       TempRGB(1) = Hue
-      TempRGB(2) = CDbl(Hue - 1.0 / 3.0)
+      TempRGB(2) = Hue - 1.0 / 3.0
       For i = 0 To 2
         If TempRGB(i) < 0 Then TempRGB(i) += 1.0
         If TempRGB(i) > 1 Then TempRGB(i) -= 1.0
