@@ -536,13 +536,13 @@ Public Class NorraNor
 
   ''' <summary>
   ''' Draw order matters here: background fill, then image, then text, so text sits on top of the
-  ''' image. The outline is drawn last over all of them. MyRoundVariable is the corner arc's
-  ''' bounding-box size; MyRoundVariable2 is half of it, used where straight edges meet the arcs.
+  ''' image. The outline is drawn last over all of them. MyCornerSize is the corner arc's
+  ''' bounding-box size; MyHalfCornerSize is half of it, used where straight edges meet the arcs.
   ''' </summary>
-  Private Sub DrawNorraNor(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyRoundVariable As Integer)
+  Private Sub DrawNorraNor(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyCornerSize As Integer)
     e.Graphics.SmoothingMode = SmoothingMode.HighQuality
     ' Half the corner size, rounded down. For example, Rounded 7 gives 3.
-    Dim MyRoundVariable2 As Integer = MyRoundVariable \ 2
+    Dim MyHalfCornerSize As Integer = MyCornerSize \ 2
 
     Dim myPath As New GraphicsPath() 'Creating Graphics Path the main path of Drawing
 
@@ -565,7 +565,7 @@ Public Class NorraNor
       ' each arc to the previous one with a straight line, which forms the edges.
       myPath.AddArc(1, 1, 3, 3, 180, 90)
     Else
-      myPath.AddArc(1, 1, MyRoundVariable, MyRoundVariable, 180, 90)
+      myPath.AddArc(1, 1, MyCornerSize, MyCornerSize, 180, 90)
     End If
 
     'UpperRightCorner
@@ -575,21 +575,21 @@ Public Class NorraNor
     Else
       ' The arc box ends at Width - 1, matching the 1 px inset on the left. For example, Width
       ' 100 and Rounded 20 give x = 79, so the box covers 79..99.
-      myPath.AddArc(Me.Width - (1 + MyRoundVariable), 1, MyRoundVariable, MyRoundVariable, 270, 90)
+      myPath.AddArc(Me.Width - (1 + MyCornerSize), 1, MyCornerSize, MyCornerSize, 270, 90)
     End If
 
     'BottomRightCorner
     If MyDrawBottomRightCorner = False Then
       myPath.AddArc(Me.Width - 4, Me.Height - 4, 3, 3, 0, 90)
     Else
-      myPath.AddArc(Me.Width - (1 + MyRoundVariable), Me.Height - (1 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
+      myPath.AddArc(Me.Width - (1 + MyCornerSize), Me.Height - (1 + MyCornerSize), MyCornerSize, MyCornerSize, 0, 90)
     End If
 
     'BottomLeftCorner
     If MyDrawBottomLeftCorner = False Then
       myPath.AddArc(1, Me.Height - 4, 3, 3, 90, 90)
     Else
-      myPath.AddArc(1, Me.Height - (1 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
+      myPath.AddArc(1, Me.Height - (1 + MyCornerSize), MyCornerSize, MyCornerSize, 90, 90)
     End If
 
     ' Closing joins the bottom-left arc back to the upper-left one, which forms the left edge.
@@ -612,10 +612,10 @@ Public Class NorraNor
 
     'Calling DrawImage() function here
     'DrawImage() function should not be called inside NorraNors OnPaint event itself Why because if it will then in run time Image not gets dispose after Setting Image=Nothing.
-    If Not Image Is Nothing Then DrawImage(e, MyRoundVariable2, myPath)
+    If Not Image Is Nothing Then DrawImage(e, MyHalfCornerSize, myPath)
 
     'Now Calling DrawString() function
-    DrawString(e, MyRoundVariable, MyRoundVariable2)
+    DrawString(e, MyCornerSize, MyHalfCornerSize)
 
     'Drawing Borders
     If MyUseAsLine = False Then
@@ -648,25 +648,25 @@ Public Class NorraNor
           ' use a 3 px arc ending at Width - 2.
           e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, 3, 3, 180, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, MyRoundVariable, MyRoundVariable, 180, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, 2, MyCornerSize, MyCornerSize, 180, 90)
         End If
 
         If MyDrawUpperRightCorner = False Then
           e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - 5, 2, 3, 3, 270, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable), 2, MyRoundVariable, MyRoundVariable, 270, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyCornerSize), 2, MyCornerSize, MyCornerSize, 270, 90)
         End If
 
         If MyDrawBottomRightCorner = False Then
           e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - 5, Me.Height - 5, 3, 3, 0, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable), Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyCornerSize), Me.Height - (2 + MyCornerSize), MyCornerSize, MyCornerSize, 0, 90)
         End If
 
         If MyDrawBottomLeftCorner = False Then
           e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, Me.Height - 5, 3, 3, 90, 90)
         Else
-          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
+          e.Graphics.DrawArc(New Pen(MyBorderColor, 1.0F), 2, Me.Height - (2 + MyCornerSize), MyCornerSize, MyCornerSize, 90, 90)
         End If
 
         '*********************************************************************************************************************************************
@@ -678,41 +678,41 @@ Public Class NorraNor
           ' Rounded 20 make the top edge run from 90 to 12.
           e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + 1), 2, 2 + 1, 2)
         ElseIf MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + 1, 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyHalfCornerSize), 2, 2 + 1, 2)
         ElseIf MyDrawUpperLeftCorner = True And MyDrawUpperRightCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + 1), 2, 2 + MyRoundVariable2, 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + 1), 2, 2 + MyHalfCornerSize, 2)
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + MyRoundVariable2, 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (2 + MyHalfCornerSize), 2, 2 + MyHalfCornerSize, 2)
         End If
 
         If MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = False Then
           e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + 1))
         ElseIf MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyHalfCornerSize))
         ElseIf MyDrawUpperRightCorner = True And MyDrawBottomRightCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + 1))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyHalfCornerSize), Me.Width - 2, Me.Height - (1 + 1))
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - 2, (2 + MyHalfCornerSize), Me.Width - 2, Me.Height - (1 + MyHalfCornerSize))
         End If
 
         If MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = False Then
           e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + 1, Me.Height - 2)
         ElseIf MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyHalfCornerSize, Me.Height - 2)
         ElseIf MyDrawBottomRightCorner = True And MyDrawBottomLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + 1, Me.Height - 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyHalfCornerSize), Me.Height - 2, 2 + 1, Me.Height - 2)
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), Me.Width - (1 + MyHalfCornerSize), Me.Height - 2, 2 + MyHalfCornerSize, Me.Height - 2)
         End If
 
         If MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = False Then
           e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + 1))
         ElseIf MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = True Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + 1))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyHalfCornerSize), 2, Me.Height - (2 + 1))
         ElseIf MyDrawBottomLeftCorner = True And MyDrawUpperLeftCorner = False Then
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyRoundVariable2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyHalfCornerSize))
         Else
-          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + MyRoundVariable2))
+          e.Graphics.DrawLine(New Pen(MyBorderColor, 1.0F), 2, (2 + MyHalfCornerSize), 2, Me.Height - (2 + MyHalfCornerSize))
         End If
         '----------------------------------------------------------------------------------------------------------------------
 
@@ -739,25 +739,25 @@ Public Class NorraNor
       If MyDrawUpperLeftCorner = False Then
         e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, 3, 3, 180, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, MyRoundVariable, MyRoundVariable, 180, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, 2, MyCornerSize, MyCornerSize, 180, 90)
       End If
 
       If MyDrawUpperRightCorner = False Then
         e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - 5, 2, 3, 3, 270, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyRoundVariable), 2, MyRoundVariable, MyRoundVariable, 270, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyCornerSize), 2, MyCornerSize, MyCornerSize, 270, 90)
       End If
 
       If MyDrawBottomRightCorner = False Then
         e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - 5, Me.Height - 5, 3, 3, 0, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyRoundVariable), Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 0, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), Me.Width - (2 + MyCornerSize), Me.Height - (2 + MyCornerSize), MyCornerSize, MyCornerSize, 0, 90)
       End If
 
       If MyDrawBottomLeftCorner = False Then
         e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, Me.Height - 5, 3, 3, 90, 90)
       Else
-        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, Me.Height - (2 + MyRoundVariable), MyRoundVariable, MyRoundVariable, 90, 90)
+        e.Graphics.DrawArc(New Pen(Color.White, 1.6F), 2, Me.Height - (2 + MyCornerSize), MyCornerSize, MyCornerSize, 90, 90)
       End If
 
 
@@ -767,41 +767,41 @@ Public Class NorraNor
       If MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = False Then
         e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + 1), 2, 2 + 1, 2)
       ElseIf MyDrawUpperLeftCorner = False And MyDrawUpperRightCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + 1, 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyHalfCornerSize), 2, 2 + 1, 2)
       ElseIf MyDrawUpperLeftCorner = True And MyDrawUpperRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + 1), 2, 2 + MyRoundVariable2, 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + 1), 2, 2 + MyHalfCornerSize, 2)
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyRoundVariable2), 2, 2 + MyRoundVariable2, 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (2 + MyHalfCornerSize), 2, 2 + MyHalfCornerSize, 2)
       End If
 
       If MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = False Then
         e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + 1))
       ElseIf MyDrawUpperRightCorner = False And MyDrawBottomRightCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + 1), Me.Width - 2, Me.Height - (1 + MyHalfCornerSize))
       ElseIf MyDrawUpperRightCorner = True And MyDrawBottomRightCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + 1))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyHalfCornerSize), Me.Width - 2, Me.Height - (1 + 1))
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyRoundVariable2), Me.Width - 2, Me.Height - (1 + MyRoundVariable2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - 2, (2 + MyHalfCornerSize), Me.Width - 2, Me.Height - (1 + MyHalfCornerSize))
       End If
 
       If MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = False Then
         e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + 1, Me.Height - 2)
       ElseIf MyDrawBottomRightCorner = False And MyDrawBottomLeftCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + 1), Me.Height - 2, 2 + MyHalfCornerSize, Me.Height - 2)
       ElseIf MyDrawBottomRightCorner = True And MyDrawBottomLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + 1, Me.Height - 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyHalfCornerSize), Me.Height - 2, 2 + 1, Me.Height - 2)
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyRoundVariable2), Me.Height - 2, 2 + MyRoundVariable2, Me.Height - 2)
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), Me.Width - (1 + MyHalfCornerSize), Me.Height - 2, 2 + MyHalfCornerSize, Me.Height - 2)
       End If
 
       If MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = False Then
         e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + 1))
       ElseIf MyDrawBottomLeftCorner = False And MyDrawUpperLeftCorner = True Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + 1))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyHalfCornerSize), 2, Me.Height - (2 + 1))
       ElseIf MyDrawBottomLeftCorner = True And MyDrawUpperLeftCorner = False Then
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyRoundVariable2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + 1), 2, Me.Height - (2 + MyHalfCornerSize))
       Else
-        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyRoundVariable2), 2, Me.Height - (2 + MyRoundVariable2))
+        e.Graphics.DrawLine(New Pen(Color.White, 1.0F), 2, (2 + MyHalfCornerSize), 2, Me.Height - (2 + MyHalfCornerSize))
       End If
     End If
     '----------------------------------------------------------------------------------------------------------------------
@@ -818,8 +818,8 @@ Public Class NorraNor
           focusPen.DashStyle = DashStyle.Dot
           ' The focus rectangle sits 7 px inside each edge, plus an eighth of the corner size.
           ' For example, Rounded 20 gives 7 + 10 \ 4 = 9 px, so the width is Width - 18.
-          Dim Variable As Integer = MyRoundVariable2 \ 4
-          e.Graphics.DrawRectangle(focusPen, 7 + Variable, 7 + Variable, Width - (7 + Variable + (7 + Variable)), Height - (7 + Variable + (7 + Variable)))
+          Dim focusInset As Integer = MyHalfCornerSize \ 4
+          e.Graphics.DrawRectangle(focusPen, 7 + focusInset, 7 + focusInset, Width - (7 + focusInset + (7 + focusInset)), Height - (7 + focusInset + (7 + focusInset)))
           focusPen.Dispose()
         End If
       End If
@@ -840,7 +840,7 @@ Public Class NorraNor
     myPath.Dispose() 'Now first call the dispose method of graphic path then return:
   End Sub
 
-  Private Sub DrawImage(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyRoundVariable2 As Integer,
+  Private Sub DrawImage(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyHalfCornerSize As Integer,
                         ByVal MyPath As System.Drawing.Drawing2D.GraphicsPath)
     e.Graphics.SmoothingMode = SmoothingMode.HighQuality
     MyImage = Image
@@ -915,32 +915,32 @@ Public Class NorraNor
       If MyImagePosition = ImagePositionOptions.TopLeft Then
         ' Left-aligned images start half the corner size plus 3 px in, to clear a rounded
         ' corner.
-        newImagePosition_x = MyRoundVariable2 + 3
+        newImagePosition_x = MyHalfCornerSize + 3
         newImagePosition_y = 3
       ElseIf MyImagePosition = ImagePositionOptions.TopCenter Then
         newImagePosition_x = (Width - myBmpSize.Width) / 2
         newImagePosition_y = 3
       ElseIf MyImagePosition = ImagePositionOptions.TopRight Then
-        newImagePosition_x = (Width - MyRoundVariable2) - myBmpSize.Width - 2
+        newImagePosition_x = (Width - MyHalfCornerSize) - myBmpSize.Width - 2
         newImagePosition_y = 3
       ElseIf MyImagePosition = ImagePositionOptions.MiddleLeft Then
-        newImagePosition_x = MyRoundVariable2 + 3
+        newImagePosition_x = MyHalfCornerSize + 3
         ' MiddleLeft and MiddleCenter are placed 4 px below the true vertical centre.
         newImagePosition_y = (Height - myBmpSize.Height) / 2 + 4
       ElseIf MyImagePosition = ImagePositionOptions.MiddleCenter Then
         newImagePosition_x = (Width - myBmpSize.Width) / 2
         newImagePosition_y = (Height - myBmpSize.Height) / 2 + 4
       ElseIf MyImagePosition = ImagePositionOptions.MiddleRight Then
-        newImagePosition_x = (Width - MyRoundVariable2) - myBmpSize.Width - 2
+        newImagePosition_x = (Width - MyHalfCornerSize) - myBmpSize.Width - 2
         newImagePosition_y = (Height - myBmpSize.Height) / 2
       ElseIf MyImagePosition = ImagePositionOptions.BottomLeft Then
-        newImagePosition_x = MyRoundVariable2 + 3
+        newImagePosition_x = MyHalfCornerSize + 3
         newImagePosition_y = Height - myBmpSize.Height - 2
       ElseIf MyImagePosition = ImagePositionOptions.BottomCenter Then
         newImagePosition_x = (Width - myBmpSize.Width) / 2
         newImagePosition_y = Height - myBmpSize.Height - 2
       ElseIf MyImagePosition = ImagePositionOptions.BottomRight Then
-        newImagePosition_x = (Width - MyRoundVariable2) - myBmpSize.Width - 2
+        newImagePosition_x = (Width - MyHalfCornerSize) - myBmpSize.Width - 2
         newImagePosition_y = Height - myBmpSize.Height - 2
       End If
       ' An image larger than the control would get a negative offset; it is pinned to (1,1), so
@@ -956,23 +956,23 @@ Public Class NorraNor
   ''' Places the text from its measured size, including any "&amp;" characters, and the chosen
   ''' TextPosition.
   ''' </summary>
-  Private Sub DrawString(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyRoundVariable As Integer, ByVal MyRoundVariable2 As Integer)
+  Private Sub DrawString(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyCornerSize As Integer, ByVal MyHalfCornerSize As Integer)
     e.Graphics.TextRenderingHint = TextRenderingHint.ClearTypeGridFit
     e.Graphics.SmoothingMode = SmoothingMode.HighQuality
     Dim textBounds As SizeF = e.Graphics.MeasureString(Text, Font)
 
     ' Right-aligned text moves right by a fifth of the corner size. For example, Rounded 20
     ' gives 4 px.
-    Dim MyVariable As Integer = MyRoundVariable \ 5
+    Dim MyRightShift As Integer = MyCornerSize \ 5
 
     ' With UseMnemonic, the "&" is measured but not drawn. Centred and right-aligned text is
     ' shifted right to make up for it. For example, an "&" 10 px wide gives MoveText 8, and
     ' centred text then moves by 4.
-    Dim findMnemonic As SizeF = e.Graphics.MeasureString("&", Font)
+    Dim mnemonicSize As SizeF = e.Graphics.MeasureString("&", Font)
     Dim MoveText
     If UseMnemonic Then
       If Text.Contains("&") Then
-        MoveText = CLng(findMnemonic.Width) \ 2 + 3  'half the size of the "&" in width, plus slight offset (3-pixel)
+        MoveText = CLng(mnemonicSize.Width) \ 2 + 3  'half the size of the "&" in width, plus slight offset (3-pixel)
       Else
         MoveText = 0
       End If
@@ -981,69 +981,69 @@ Public Class NorraNor
     End If
 
     'TopLeft
-    Dim textposition_x_MyVariable As Single
-    Dim textposition_y_MyVariable As Single
+    Dim textPosition_x As Single
+    Dim textPosition_y As Single
     If MyTextPosition = TextPositionOptions.TopLeft Then
-      textposition_x_MyVariable = MyRoundVariable2
-      textposition_y_MyVariable = 1
+      textPosition_x = MyHalfCornerSize
+      textPosition_y = 1
     End If
 
     'TopCenter
     If MyTextPosition = TextPositionOptions.TopCenter Then
-      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
-      textposition_y_MyVariable = 1
+      textPosition_x = (Width - textBounds.Width) / 2 + MoveText \ 2
+      textPosition_y = 1
     End If
 
     'TopRight
     If MyTextPosition = TextPositionOptions.TopRight Then
-      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
-      textposition_y_MyVariable = 1
+      textPosition_x = (Me.Width - MyHalfCornerSize - textBounds.Width + MyRightShift) + MoveText
+      textPosition_y = 1
     End If
 
     'MiddleLeft
     If MyTextPosition = TextPositionOptions.MiddleLeft Then
-      textposition_x_MyVariable = MyRoundVariable2
-      textposition_y_MyVariable = (Height - textBounds.Height) / 2
+      textPosition_x = MyHalfCornerSize
+      textPosition_y = (Height - textBounds.Height) / 2
     End If
 
     'MiddleCenter
     If MyTextPosition = TextPositionOptions.MiddleCenter Then
-      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
-      textposition_y_MyVariable = (Height - textBounds.Height) / 2
+      textPosition_x = (Width - textBounds.Width) / 2 + MoveText \ 2
+      textPosition_y = (Height - textBounds.Height) / 2
     End If
 
     'MiddleRight
     If MyTextPosition = TextPositionOptions.MiddleRight Then
-      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
-      textposition_y_MyVariable = (Height - textBounds.Height) / 2
+      textPosition_x = (Me.Width - MyHalfCornerSize - textBounds.Width + MyRightShift) + MoveText
+      textPosition_y = (Height - textBounds.Height) / 2
     End If
 
     'BottomLeft
     If MyTextPosition = TextPositionOptions.BottomLeft Then
-      textposition_x_MyVariable = MyRoundVariable2 + 1
-      textposition_y_MyVariable = Height - textBounds.Height - 1
+      textPosition_x = MyHalfCornerSize + 1
+      textPosition_y = Height - textBounds.Height - 1
     End If
 
     'BottomCenter
     If MyTextPosition = TextPositionOptions.BottomCenter Then
-      textposition_x_MyVariable = (Width - textBounds.Width) / 2 + MoveText \ 2
-      textposition_y_MyVariable = Height - textBounds.Height - 1
+      textPosition_x = (Width - textBounds.Width) / 2 + MoveText \ 2
+      textPosition_y = Height - textBounds.Height - 1
     End If
 
     'BottomRight
     If MyTextPosition = TextPositionOptions.BottomRight Then
-      textposition_x_MyVariable = (Me.Width - MyRoundVariable2 - textBounds.Width + MyVariable) + MoveText
-      textposition_y_MyVariable = Height - textBounds.Height - 1
+      textPosition_x = (Me.Width - MyHalfCornerSize - textBounds.Width + MyRightShift) + MoveText
+      textPosition_y = Height - textBounds.Height - 1
     End If
 
     ' Text wider or taller than the control would start off-edge; it is pinned to 1.
-    If textposition_x_MyVariable <= 0 Then textposition_x_MyVariable = 1
-    If textposition_y_MyVariable <= 0 Then textposition_y_MyVariable = 1
+    If textPosition_x <= 0 Then textPosition_x = 1
+    If textPosition_y <= 0 Then textPosition_y = 1
 
-    Dim mySTRG As StringFormat = New StringFormat
+    Dim myStringFormat As StringFormat = New StringFormat
     ' Shows the hotkey underline under the character after "&". It is used only when UseMnemonic
     ' is True.
-    mySTRG.HotkeyPrefix = HotkeyPrefix.Show
+    myStringFormat.HotkeyPrefix = HotkeyPrefix.Show
 
 
     Dim textToDraw As String = Text
@@ -1069,19 +1069,19 @@ Public Class NorraNor
     Dim textBrush As New SolidBrush(MyTextColor)
     If Enabled = False Then
       If UseMnemonic Then
-        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
+        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textPosition_x), CInt(textPosition_y)), myStringFormat)
       Else
-        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
+        e.Graphics.DrawString(textToDraw, Font, Brushes.Silver, New System.Drawing.Point(CInt(textPosition_x), CInt(textPosition_y)))
       End If
     Else
       If UseMnemonic Then
-        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)), mySTRG)
+        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textPosition_x), CInt(textPosition_y)), myStringFormat)
       Else
-        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textposition_x_MyVariable), CInt(textposition_y_MyVariable)))
+        e.Graphics.DrawString(textToDraw, Font, textBrush, New System.Drawing.Point(CInt(textPosition_x), CInt(textPosition_y)))
       End If
     End If
     textBrush.Dispose()
-    mySTRG.Dispose()
+    myStringFormat.Dispose()
   End Sub
 
   Private Sub FillBackColorWithDifferentFillingStyle(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal MyPath As System.Drawing.Drawing2D.GraphicsPath, ByVal MyBackColor1 As Color, ByVal MyBackColor2 As Color)
@@ -1125,33 +1125,33 @@ Public Class NorraNor
         ' Two transparent colours skip the HSL tinting and give a plain vertical gradient.
         myLinColor = New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Vertical)
       Else
-        Dim myKryptonLuminosityValue2 As Double
+        Dim myLightestLuminosity As Double
         ' The two halves add up to brightness + 0.9, capped to 0.95 when over 1. Brightness 0.5
         ' gives 1.4, capped to 0.95. Brightness 0.04 gives 0.94.
-        myKryptonLuminosityValue2 = (MyBackColor1.GetBrightness + 0.9) / 2 + (MyBackColor1.GetBrightness + 0.9) / 2
-        If myKryptonLuminosityValue2 > 1 Then
-          myKryptonLuminosityValue2 = 0.95
+        myLightestLuminosity = (MyBackColor1.GetBrightness + 0.9) / 2 + (MyBackColor1.GetBrightness + 0.9) / 2
+        If myLightestLuminosity > 1 Then
+          myLightestLuminosity = 0.95
         End If
 
-        Dim myKryptonLuminosityValue As Double
-        myKryptonLuminosityValue = (MyBackColor1.GetBrightness + 1) / 2
+        Dim myLighterLuminosity As Double
+        myLighterLuminosity = (MyBackColor1.GetBrightness + 1) / 2
         ' Pure white would come out the same for both tints, so both are set to full luminosity.
         If MyBackColor1.GetBrightness = 1 Then
-          myKryptonLuminosityValue = 1.0
-          myKryptonLuminosityValue2 = 1.0
+          myLighterLuminosity = 1.0
+          myLightestLuminosity = 1.0
         End If
         ' GetHue returns degrees 0..360, while HSL_to_RGB expects hue in 0..1, hence the
         ' division by 360. The lighter tint uses luminosity (brightness + 1) / 2; for example
         ' 0.5 becomes 0.75.
-        Dim myColor234 As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myKryptonLuminosityValue)
-        Dim myColor2 As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myKryptonLuminosityValue2)
+        Dim myLighterColor As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myLighterLuminosity)
+        Dim myLightestColor As Color = HSL_to_RGB(MyBackColor1.GetHue / 360, MyBackColor1.GetSaturation, myLightestLuminosity)
 
         Dim blend As ColorBlend
         Dim linGrBrush As LinearGradientBrush
         Dim colors(5) As Color
 
-        colors(0) = myColor2
-        colors(1) = myColor234
+        colors(0) = myLightestColor
+        colors(1) = myLighterColor
         colors(2) = MyBackColor1
         colors(3) = MyBackColor2
         colors(4) = MyBackColor2
@@ -1182,108 +1182,108 @@ Public Class NorraNor
       ' The path gradient uses the button outline itself. BackColor2 sits at the centre and
       ' BackColor1 at the edges, and it fills directly and returns, so the linear brush below is
       ' not used.
-      Dim path_buffer As PathGradientBrush = New PathGradientBrush(MyPath)
-      path_buffer.CenterColor = MyBackColor2
-      path_buffer.SurroundColors = New Color() {MyBackColor1}
+      Dim myPathBrush As PathGradientBrush = New PathGradientBrush(MyPath)
+      myPathBrush.CenterColor = MyBackColor2
+      myPathBrush.SurroundColors = New Color() {MyBackColor1}
       ' The centre colour stays solid over the inner 80% of the width and 60% of the height
       ' before fading to the edge colour.
-      path_buffer.FocusScales = New PointF(0.8F, 0.6F)
-      e.Graphics.FillPath(path_buffer, MyPath)
-      path_buffer.Dispose()
+      myPathBrush.FocusScales = New PointF(0.8F, 0.6F)
+      e.Graphics.FillPath(myPathBrush, MyPath)
+      myPathBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.LaserBeamVerticalLook Then
-      Dim myLinColor49 As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Vertical)
+      Dim myLaserBeamBrush As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Vertical)
       ' The three colours replace the array sized here, giving BackColor1 at both ends and
       ' BackColor2 in the middle.
-      Dim inten49 As New ColorBlend(4)
-      inten49.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
-      inten49.Positions = New Single() {0.0F, 0.5F, 1.0F}
-      myLinColor49.InterpolationColors = inten49
-      myLinColor = myLinColor49
+      Dim myLaserBeamBlend As New ColorBlend(4)
+      myLaserBeamBlend.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
+      myLaserBeamBlend.Positions = New Single() {0.0F, 0.5F, 1.0F}
+      myLaserBeamBrush.InterpolationColors = myLaserBeamBlend
+      myLinColor = myLaserBeamBrush
     ElseIf MyColorFillingStyle = ColorEffect.LaserBeamHorizontalLook Then
-      Dim myLinColor50 As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Horizontal)
-      Dim inten50 As New ColorBlend(4)
-      inten50.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
-      inten50.Positions = New Single() {0.0F, 0.5F, 1.0F}
-      myLinColor50.InterpolationColors = inten50
-      myLinColor = myLinColor50
+      Dim myLaserBeamBrush As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.Horizontal)
+      Dim myLaserBeamBlend As New ColorBlend(4)
+      myLaserBeamBlend.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
+      myLaserBeamBlend.Positions = New Single() {0.0F, 0.5F, 1.0F}
+      myLaserBeamBrush.InterpolationColors = myLaserBeamBlend
+      myLinColor = myLaserBeamBrush
       '***********************************************************************************************************************************************
     ElseIf MyColorFillingStyle = ColorEffect.LaserBeamBackwardDiagonalLook Then
-      Dim myLinColor50 As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.BackwardDiagonal)
+      Dim myLaserBeamBrush As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.BackwardDiagonal)
       ''This one is not working as expupacted
-      Dim inten50 As New ColorBlend(4)
-      inten50.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
-      inten50.Positions = New Single() {0.0F, 0.5F, 1.0F}
-      myLinColor50.InterpolationColors = inten50
-      myLinColor = myLinColor50
+      Dim myLaserBeamBlend As New ColorBlend(4)
+      myLaserBeamBlend.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
+      myLaserBeamBlend.Positions = New Single() {0.0F, 0.5F, 1.0F}
+      myLaserBeamBrush.InterpolationColors = myLaserBeamBlend
+      myLinColor = myLaserBeamBrush
       '***********************************************************************************************************************************************
     ElseIf MyColorFillingStyle = ColorEffect.LaserBeamForwardDiagonalLook Then
-      Dim myLinColor50 As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.ForwardDiagonal)
+      Dim myLaserBeamBrush As New LinearGradientBrush(rec, MyBackColor1, MyBackColor2, LinearGradientMode.ForwardDiagonal)
       ''This one is not working as expupacted
-      Dim inten50 As New ColorBlend(4)
-      inten50.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
-      inten50.Positions = New Single() {0.0F, 0.5F, 1.0F}
-      myLinColor50.InterpolationColors = inten50
-      myLinColor = myLinColor50
+      Dim myLaserBeamBlend As New ColorBlend(4)
+      myLaserBeamBlend.Colors = New Color() {MyBackColor1, MyBackColor2, MyBackColor1}
+      myLaserBeamBlend.Positions = New Single() {0.0F, 0.5F, 1.0F}
+      myLaserBeamBrush.InterpolationColors = myLaserBeamBlend
+      myLinColor = myLaserBeamBrush
       '************************************************************************************************************************************************
     ElseIf MyColorFillingStyle = ColorEffect.ZigZagLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush62 As New HatchBrush(HatchStyle.ZigZag, MyBackColor1, MyBackColor2)
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.ZigZag, MyBackColor1, MyBackColor2)
       ' In a hatch brush the first colour draws the pattern lines and the second the gaps
       ' between them.
-      e.Graphics.FillPath(MyHatchBrush62, MyPath)
-      MyHatchBrush62.Dispose()
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.TrellisLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush63 As New HatchBrush(HatchStyle.Trellis, MyBackColor1, MyBackColor2)
-      e.Graphics.FillPath(MyHatchBrush63, MyPath)
-      MyHatchBrush63.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.Trellis, MyBackColor1, MyBackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.GridLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush64 As New HatchBrush(HatchStyle.SmallGrid, BackColor1, BackColor2)
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.SmallGrid, BackColor1, BackColor2)
       ' GridLook reads the BackColor1/BackColor2 properties, not the parameters, so hover, focus
       ' and disabled colours have no effect on it. ConfettiLook through CheckerBoardLook
       ' likewise use BackColor1 and BackColor2 directly.
-      e.Graphics.FillPath(MyHatchBrush64, MyPath)
-      MyHatchBrush64.Dispose()
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.ConfettiLook Then
       'Remember that hatch brushes don"t have a backcolor property.
-      Dim MyHatchBrush65 As New HatchBrush(HatchStyle.SmallConfetti, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush65, MyPath)
-      MyHatchBrush65.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.SmallConfetti, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.PlaidLook Then
       'Remember that hatch brushes don"t have a backcolor property.
-      Dim MyHatchBrush66 As New HatchBrush(HatchStyle.Plaid, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush66, MyPath)
-      MyHatchBrush66.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.Plaid, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.verticalLineLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush67 As New HatchBrush(HatchStyle.NarrowVertical, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush67, MyPath)
-      MyHatchBrush67.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.NarrowVertical, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.HorizontalLineLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush68 As New HatchBrush(HatchStyle.NarrowHorizontal, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush68, MyPath)
-      MyHatchBrush68.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.NarrowHorizontal, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.BrickLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush69 As New HatchBrush(HatchStyle.HorizontalBrick, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush69, MyPath)
-      MyHatchBrush69.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.HorizontalBrick, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     ElseIf MyColorFillingStyle = ColorEffect.CheckerBoardLook Then
       'Remember that hatch brushes don"t have a backcolor property
-      Dim MyHatchBrush70 As New HatchBrush(HatchStyle.LargeCheckerBoard, MyUpperBackColor, BackColor2)
-      e.Graphics.FillPath(MyHatchBrush70, MyPath)
-      MyHatchBrush70.Dispose()
+      Dim MyHatchBrush As New HatchBrush(HatchStyle.LargeCheckerBoard, MyUpperBackColor, BackColor2)
+      e.Graphics.FillPath(MyHatchBrush, MyPath)
+      MyHatchBrush.Dispose()
       Return
     End If
     ' Reached only by the gradient styles. The pattern and sunshine styles have already filled
