@@ -1,5 +1,4 @@
 Imports System
-Imports VB = Microsoft.VisualBasic
 Imports System.Windows.Forms
 Imports System.Drawing.Drawing2D
 
@@ -305,8 +304,7 @@ Public Class myTextboxControl
         Get
             ' The getter returns the value without ',', '$' and '%', so callers get "1234.50" back
             ' from a box showing "$1,234.50".
-            Dim tmpStr As String = ""
-            tmpStr = myTextBox.Text
+            Dim tmpStr As String = myTextBox.Text
             tmpStr = tmpStr.Replace(",", "")
             tmpStr = tmpStr.Replace("$", "")
             tmpStr = tmpStr.Replace("%", "")
@@ -372,7 +370,6 @@ Public Class myTextboxControl
         newSize.Height = myTextBox.Height()
         newSize.Width = _textboxWidth
         Me.Size = newSize
-        newSize.Width = _textboxWidth
         myTextBox.Size = newSize
     End Sub
 
@@ -381,13 +378,12 @@ Public Class myTextboxControl
     End Sub
 
     Private Sub mytextbox_lostfocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles myTextBox.LostFocus
-        Dim myLen As Boolean = True
         toolTip1.Hide(Me)
         Dim stmp As String = myTextBox.Text.Trim
         gTextboxFocused = False
         Select Case _textboxType
             Case enumTextBoxType.AlphaNumberc
-                If Not stmp = myTextBox.Text.Trim.ToString.ToUpper Then
+                If Not stmp = myTextBox.Text.Trim.ToUpper Then
                     If _textboxFormat = enumTextboxFormat.Formated Then
                         mySetTitleFormat(myTextBox.Text.Trim)
                     End If
@@ -399,28 +395,25 @@ Public Class myTextboxControl
                 myTextBox.Text = myTextBox.Text.Replace("$", "")
                 myTextBox.Text = myTextBox.Text.Replace("%", "")
                 mySetNumberFormat(myText)
-                If _Currency And myLen Then
+                If _Currency Then
                     myTextBox.Text = FormatCurrency(Val(myText))
                 End If
-                If myLen Then
-                    ' The myText setter has already trimmed one zero. Only a currency text formatted
-                    ' again above still needs its zero trimmed.
-                    If _trimZero And _Currency Then
-                        If myTextBox.Text.Trim.EndsWith("0") And myTextBox.Text.Contains(".") Then
-                            myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
-                        End If
+                ' The myText setter has already trimmed one zero. Only a currency text formatted
+                ' again above still needs its zero trimmed.
+                If _trimZero And _Currency Then
+                    If myTextBox.Text.Trim.EndsWith("0") And myTextBox.Text.Contains(".") Then
+                        myTextBox.Text = myTextBox.Text.Substring(0, myTextBox.Text.Trim.Length() - 1)
                     End If
-                    If _PercentSign Then
-                        If Not myTextBox.Text.Contains("%") Then
-                            myTextBox.Text = myTextBox.Text & "%"
-                        
-                        End If
+                End If
+                If _PercentSign Then
+                    If Not myTextBox.Text.Contains("%") Then
+                        myTextBox.Text = myTextBox.Text & "%"
                     End If
                 End If
             Case enumTextBoxType.Alphabates
                 ' Text that is already all upper-case, such as "USA", is left as typed. Only mixed
                 ' or lower-case text is title-cased.
-                If Not stmp = myTextBox.Text.Trim.ToString.ToUpper Then
+                If Not stmp = myTextBox.Text.Trim.ToUpper Then
                     If _textboxFormat = enumTextboxFormat.Formated Then
                         mySetTitleFormat(myTextBox.Text.Trim)
                     End If
@@ -452,7 +445,6 @@ Public Class myTextboxControl
             End If
         End If
 
-        Dim Stmp As String = myTextBox.Text.Trim
         ' PasswordChar is applied here on every focus, because the textbox_Format setter does not
         ' touch it.
         If _textboxFormat = enumTextboxFormat.Password Then
@@ -543,8 +535,6 @@ Public Class myTextboxControl
     Public Function mySplitMessage(ByVal paramMsgLength As Int16) As String
         Dim sTmp As String = ""
         Dim pos As Int16, len1, tmpLen As Int16
-        Dim tmpStr As String = ""
-        pos = 0
         len1 = paramMsgLength
         tmpLen = paramMsgLength
         Dim myExtraLen As Int16 = 0
@@ -558,7 +548,7 @@ Public Class myTextboxControl
                 myExtraLen = 0
                 Do While (Not _toolTipMessage.Chars(pos + len1).ToString = " ") And Not (_toolTipMessage.Chars(pos + len1).ToString = ".")
                     len1 = len1 + 1
-                    If _toolTipMessage.ToString.Length <= pos + len1 Then Exit Do
+                    If _toolTipMessage.Length <= pos + len1 Then Exit Do
                     myExtraLen = myExtraLen + 1
                 Loop
                 sTmp = sTmp & _toolTipMessage.Substring(pos, len1) & Chr(13)
