@@ -627,7 +627,7 @@ Public Class myTextboxControl
     Private Sub mySetTitleFormat(ByVal paramStr As String)
         Dim Stmp As String = ""
         Dim Stmp2 As String = ""
-        Dim mysMPT1 As Boolean = False
+        Dim mySeparatorFound As Boolean = False
         Dim i As Integer
         Dim myChr As String
 
@@ -641,7 +641,7 @@ Public Class myTextboxControl
             Stmp = Stmp & paramStr.Chars(i)
             myChr = paramStr.Chars(i)
             If paramStr.Chars(i) = " " Or paramStr.Chars(i) = "." Or paramStr.Chars(i) = "-" Then
-                mysMPT1 = True
+                mySeparatorFound = True
                 If Stmp.Trim.Length > 0 Then
                     Stmp2 = Stmp2 & Stmp.Trim.Substring(0, 1).ToUpper
                     Stmp2 = Stmp2 & Stmp.Trim.Substring(1, Stmp.Trim.Length - 1).ToLower
@@ -657,7 +657,7 @@ Public Class myTextboxControl
         ' The tail after the last separator is added only when Stmp2 does not already cover the
         ' whole input. Input that ends in a separator leaves Stmp empty, and Substring(0, 1) would
         ' throw on it.
-        If Stmp.Trim.Length = paramStr.Trim.Length And Not mysMPT1 Then
+        If Stmp.Trim.Length = paramStr.Trim.Length And Not mySeparatorFound Then
             Stmp2 = Stmp2 & Stmp.Trim.Substring(0, 1).ToUpper
             Stmp2 = Stmp2 & Stmp.Trim.Substring(1, Stmp.Trim.Length - 1).ToLower
         ElseIf Not Stmp2.Trim.Length = paramStr.Trim.Length Then
